@@ -79,11 +79,11 @@ Public Class clsDatabase
             ' Fill returns the number of rows added, so RecordCount is 0 for a query that returns
             ' no rows.
             RecordCount = DBDA.Fill(DBDT)
-            ' Reached only after a successful fill, so the next query starts with no parameters.
-            Params.Clear()
         Catch ex As Exception
             Exception = "ExecQuery called from " & strCalledFrom & ": " & vbNewLine & ex.Message & vbNewLine & Query & vbNewLine
         End Try
+        ' Cleared after every query, failed or not, so the next query starts with no parameters.
+        Params.Clear()
         If DBCon.State = ConnectionState.Open Then DBCon.Close()
     End Sub
 

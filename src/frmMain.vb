@@ -22,7 +22,6 @@ Public Class frmMain
 
     ' One parameter a line, in the order of the query's ? placeholders.
     Private Sub btnRun_Click(sender As Object, e As EventArgs) Handles btnRun.Click
-        DB.Params.Clear()
         For Each Value In txtParams.Lines
             DB.AddParam("", Value)
         Next

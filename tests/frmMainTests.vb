@@ -19,6 +19,7 @@ Public Class frmMainTests
         Form.btnOpen.PerformClick()
         Run("CREATE TABLE Tracker (Id INTEGER, Name TEXT)")
         Run("INSERT INTO Tracker VALUES (?, ?), (?, ?)", "1", "One", "2", "Two")
+        Run("SELECT ? FROM Missing", "1")
         Run("SELECT Name FROM Tracker WHERE Id = ?", "2")
         Assert.Equal("1 records", Form.lblStatus.Text)
         Assert.Equal("Two", Form.dgvRows(0, 0).Value)
