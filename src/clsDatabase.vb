@@ -63,8 +63,7 @@ Public Class clsDatabase
     ''' of the ? placeholders in the query.
     ''' </summary>
     Public Sub AddParam(ByVal Name As String, ByVal Value As Object)
-        Dim ClsPAram As New OleDbParameter(Name, Value)
-        Params.Add(ClsPAram)
+        Params.Add(New OleDbParameter(Name, Value))
     End Sub
     Public Sub ExecQuery(ByRef strCalledFrom As String, ByVal Query As String)
         Try
